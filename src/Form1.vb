@@ -155,7 +155,7 @@ Public Class Form1
         End If
 
         'To begin with, the main node MUST be removed. It will be entirely written aftwards
-        xdoc.LoadXml("<Import><Group> customRef='Communication'</Group></Import>")
+        xdoc.LoadXml("<Import><Group customRef='Communication'></Group></Import>")
 
         ' Each device gives two Collections with the same id. A Collection is written even when
         ' the filter left it empty.
