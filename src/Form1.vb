@@ -62,68 +62,70 @@ Public Class Form1
         Dim _group As XmlNode
         Dim _sched As XmlNode
 
-        While Not sr.EndOfStream
+        Try
+            While Not sr.EndOfStream
 
-            ' A plain comma split, so fields must not contain commas or the columns shift.
-            _line = Split(sr.ReadLine, ",")
+                ' A plain comma split, so fields must not contain commas or the columns shift.
+                _line = Split(sr.ReadLine, ",")
 
-            Select Case _line(SCH_LineFields.TYPE)
+                Select Case _line(SCH_LineFields.TYPE)
 
-                Case "BACSCHED"
+                    Case "BACSCHED"
 
-                    If rb_All.Checked Or rb_Schedules.Checked Then
+                        If rb_All.Checked Or rb_Schedules.Checked Then
 
-                        ' A new Device is built for every row but only stored when its key is new.
-                        ' Otherwise the row is added to the existing one.
-                        Dim _newDevice As New Device
-                        _newDevice.Net = _line(SCH_LineFields.NET)
-                        _newDevice.DeviceId = _line(SCH_LineFields.DEVICE)
-                        _newDevice.AddSchedule(_line(SCH_LineFields.NAME), _line(SCH_LineFields.DESCR_0), _line(SCH_LineFields.INSTANCE), _line(SCH_LineFields.ASSOC))
+                            ' A new Device is built for every row but only stored when its key is new.
+                            ' Otherwise the row is added to the existing one.
+                            Dim _newDevice As New Device
+                            _newDevice.Net = _line(SCH_LineFields.NET)
+                            _newDevice.DeviceId = _line(SCH_LineFields.DEVICE)
+                            _newDevice.AddSchedule(_line(SCH_LineFields.NAME), _line(SCH_LineFields.DESCR_0), _line(SCH_LineFields.INSTANCE), _line(SCH_LineFields.ASSOC))
 
-                        ' The key is "net.device", for example net 5 and device 1200 give
-                        ' "5.1200". It is also used as the id of each Collection.
-                        _key = _line(SCH_LineFields.NET) & "." & _line(SCH_LineFields.DEVICE)
+                            ' The key is "net.device", for example net 5 and device 1200 give
+                            ' "5.1200". It is also used as the id of each Collection.
+                            _key = _line(SCH_LineFields.NET) & "." & _line(SCH_LineFields.DEVICE)
 
-                        If Not dic_Devices.ContainsKey(_key) Then
+                            If Not dic_Devices.ContainsKey(_key) Then
 
-                            dic_Devices.Add(_line(SCH_LineFields.NET) & "." & _line(SCH_LineFields.DEVICE), _newDevice)
+                                dic_Devices.Add(_line(SCH_LineFields.NET) & "." & _line(SCH_LineFields.DEVICE), _newDevice)
 
-                        Else
+                            Else
 
-                            dic_Devices(_key).AddSchedule(_line(SCH_LineFields.NAME), _line(SCH_LineFields.DESCR_0), _line(SCH_LineFields.INSTANCE), _line(SCH_LineFields.ASSOC))
+                                dic_Devices(_key).AddSchedule(_line(SCH_LineFields.NAME), _line(SCH_LineFields.DESCR_0), _line(SCH_LineFields.INSTANCE), _line(SCH_LineFields.ASSOC))
 
-                        End If
-
-                    End If
-
-                Case "BACCAL"
-
-                    If rb_All.Checked Or rb_Calendars.Checked Then
-
-                        Dim _newDevice As New Device
-                        _newDevice.Net = _line(CAL_LineFields.NET)
-                        _newDevice.DeviceId = _line(CAL_LineFields.DEVICE)
-                        _newDevice.AddCalendar(_line(CAL_LineFields.NAME), _line(CAL_LineFields.DESCR_0), _line(CAL_LineFields.INSTANCE))
-
-                        _key = _line(CAL_LineFields.NET) & "." & _line(CAL_LineFields.DEVICE)
-
-                        If Not dic_Devices.ContainsKey(_key) Then
-
-                            dic_Devices.Add(_line(CAL_LineFields.NET) & "." & _line(CAL_LineFields.DEVICE), _newDevice)
-
-                        Else
-
-                            dic_Devices(_key).AddCalendar(_line(CAL_LineFields.NAME), _line(CAL_LineFields.DESCR_0), _line(CAL_LineFields.INSTANCE))
+                            End If
 
                         End If
 
-                    End If
+                    Case "BACCAL"
 
-            End Select
+                        If rb_All.Checked Or rb_Calendars.Checked Then
 
-        End While
+                            Dim _newDevice As New Device
+                            _newDevice.Net = _line(CAL_LineFields.NET)
+                            _newDevice.DeviceId = _line(CAL_LineFields.DEVICE)
+                            _newDevice.AddCalendar(_line(CAL_LineFields.NAME), _line(CAL_LineFields.DESCR_0), _line(CAL_LineFields.INSTANCE))
 
-        sr.Close()
+                            _key = _line(CAL_LineFields.NET) & "." & _line(CAL_LineFields.DEVICE)
+
+                            If Not dic_Devices.ContainsKey(_key) Then
+
+                                dic_Devices.Add(_line(CAL_LineFields.NET) & "." & _line(CAL_LineFields.DEVICE), _newDevice)
+
+                            Else
+
+                                dic_Devices(_key).AddCalendar(_line(CAL_LineFields.NAME), _line(CAL_LineFields.DESCR_0), _line(CAL_LineFields.INSTANCE))
+
+                            End If
+
+                        End If
+
+                End Select
+
+            End While
+        Finally
+            sr.Close()
+        End Try
 
         'Update schedule ID when renamed in Azbil Project
 
@@ -136,6 +138,8 @@ Public Class Form1
             While Not sr.EndOfStream
 
                 _line = Split(sr.ReadLine, ",")
+                ' A blank or short row, such as a trailing empty line, has no schedule to rename.
+                If _line.Length <= Branch_LineFields.NAME Then Continue While
                 _group = GetSchedule(_line(Branch_LineFields.INSTANCE), _line(Branch_LineFields.NAME))
 
                 If _group.Name <> "NULL" Then

@@ -90,7 +90,7 @@ Public Class Form1Tests
         Dim f As Form1 = OpenForm()
         f.chk_AzbilMigration.Checked = True
         f.tbx_AzbilFilePath.Text = Path.GetTempFileName()
-        File.WriteAllLines(f.tbx_AzbilFilePath.Text, {"Id,Branch,Site,Type,Instance,Name", "1,B1,S,SCH,1,Fan", "2,B2,S,SCH,9,Boiler"})
+        File.WriteAllLines(f.tbx_AzbilFilePath.Text, {"Id,Branch,Site,Type,Instance,Name", "1,B1,S,SCH,1,Fan", "2,B2,S,SCH,9,Boiler", ""})
         f.rtb_Logs.Clear()
 
         Assert.Equal({"BACnetSchedules 5.1200: B1.Fan.Schedule Pump", "BACnetCalendars 5.1200: Holidays",
