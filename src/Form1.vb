@@ -140,13 +140,13 @@ Public Class Form1
                 _line = Split(sr.ReadLine, ",")
                 ' A blank or short row, such as a trailing empty line, has no schedule to rename.
                 If _line.Length <= Branch_LineFields.NAME Then Continue While
-                _group = GetSchedule(_line(Branch_LineFields.INSTANCE), _line(Branch_LineFields.NAME))
+                _sched = GetSchedule(_line(Branch_LineFields.INSTANCE), _line(Branch_LineFields.NAME))
 
-                If _group.Name <> "NULL" Then
+                If _sched.Name <> "NULL" Then
                     ' Renames in place, so the new id is what gets written out. Example: branch
                     ' "B1" and id "Fan" give "B1.Fan.Schedule". A schedule that has been renamed
                     ' no longer matches its old name in later lookups.
-                    _group.Attributes("id").Value = _line(1) & "." & _group.Attributes("id").Value & ".Schedule"
+                    _sched.Attributes("id").Value = _line(1) & "." & _sched.Attributes("id").Value & ".Schedule"
                 Else
                     rtb_Logs.AppendText("Branch not found for: " & _line(Branch_LineFields.NAME) & " - Instance: " & _line(Branch_LineFields.INSTANCE) & vbCrLf)
                     Console.WriteLine("Branch not found for: " & _line(Branch_LineFields.NAME) & " - Instance: " & _line(Branch_LineFields.INSTANCE))
