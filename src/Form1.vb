@@ -32,8 +32,7 @@ Public Class Form1
     End Enum
 
     ''' <summary>
-    ''' These are column indexes in the branch file. BRANCH is column 1, which is read directly when
-    ''' a schedule is renamed.
+    ''' These are column indexes in the branch file.
     ''' </summary>
     Enum Branch_LineFields
         BRANCH = 1
@@ -146,7 +145,7 @@ Public Class Form1
                     ' Renames in place, so the new id is what gets written out. Example: branch
                     ' "B1" and id "Fan" give "B1.Fan.Schedule". A schedule that has been renamed
                     ' no longer matches its old name in later lookups.
-                    _sched.Attributes("id").Value = _line(1) & "." & _sched.Attributes("id").Value & ".Schedule"
+                    _sched.Attributes("id").Value = _line(Branch_LineFields.BRANCH) & "." & _sched.Attributes("id").Value & ".Schedule"
                 Else
                     rtb_Logs.AppendText("Branch not found for: " & _line(Branch_LineFields.NAME) & " - Instance: " & _line(Branch_LineFields.INSTANCE) & vbCrLf)
                     Console.WriteLine("Branch not found for: " & _line(Branch_LineFields.NAME) & " - Instance: " & _line(Branch_LineFields.INSTANCE))
