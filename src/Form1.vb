@@ -58,7 +58,7 @@ Public Class Form1
         Dim sr As StreamReader = My.Computer.FileSystem.OpenTextFileReader(tbx_Path.Text)
         Dim _line() As String
         Dim _key As String
-        Dim _group As XmlNode
+        Dim _collection As XmlNode
         Dim _sched As XmlNode
 
         Try
@@ -165,22 +165,22 @@ Public Class Form1
         For Each item As KeyValuePair(Of String, Device) In dic_Devices
 
             'For Each item shema, make a new schema node
-            _group = xdoc.DocumentElement.ChildNodes(0).AppendChild(xdoc.CreateElement("Collection"))
-            _group.Attributes.Append(xdoc.CreateAttribute("type")).Value = "BACnetSchedules"
-            _group.Attributes.Append(xdoc.CreateAttribute("id")).Value = item.Key
+            _collection = xdoc.DocumentElement.ChildNodes(0).AppendChild(xdoc.CreateElement("Collection"))
+            _collection.Attributes.Append(xdoc.CreateAttribute("type")).Value = "BACnetSchedules"
+            _collection.Attributes.Append(xdoc.CreateAttribute("id")).Value = item.Key
 
             'Schedules
             For Each _val As KeyValuePair(Of String, XmlNode) In item.Value.Schedules
-                _group.AppendChild(_val.Value)
+                _collection.AppendChild(_val.Value)
             Next
 
-            _group = xdoc.DocumentElement.ChildNodes(0).AppendChild(xdoc.CreateElement("Collection"))
-            _group.Attributes.Append(xdoc.CreateAttribute("type")).Value = "BACnetCalendars"
-            _group.Attributes.Append(xdoc.CreateAttribute("id")).Value = item.Key
+            _collection = xdoc.DocumentElement.ChildNodes(0).AppendChild(xdoc.CreateElement("Collection"))
+            _collection.Attributes.Append(xdoc.CreateAttribute("type")).Value = "BACnetCalendars"
+            _collection.Attributes.Append(xdoc.CreateAttribute("id")).Value = item.Key
 
             'Calendars
             For Each _val As KeyValuePair(Of String, XmlNode) In item.Value.Calendars
-                _group.AppendChild(_val.Value)
+                _collection.AppendChild(_val.Value)
             Next
 
         Next
