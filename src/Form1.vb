@@ -86,7 +86,7 @@ Public Class Form1
 
                             If Not dic_Devices.ContainsKey(_key) Then
 
-                                dic_Devices.Add(_line(SCH_LineFields.NET) & "." & _line(SCH_LineFields.DEVICE), _newDevice)
+                                dic_Devices.Add(_key, _newDevice)
 
                             Else
 
@@ -109,7 +109,7 @@ Public Class Form1
 
                             If Not dic_Devices.ContainsKey(_key) Then
 
-                                dic_Devices.Add(_line(CAL_LineFields.NET) & "." & _line(CAL_LineFields.DEVICE), _newDevice)
+                                dic_Devices.Add(_key, _newDevice)
 
                             Else
 
