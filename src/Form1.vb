@@ -164,7 +164,7 @@ Public Class Form1
         ' the filter left it empty.
         For Each item As KeyValuePair(Of String, Device) In dic_Devices
 
-            'For Each item shema, make a new schema node
+            'For each device, make its Collection of schedules
             _collection = xdoc.DocumentElement.ChildNodes(0).AppendChild(xdoc.CreateElement("Collection"))
             _collection.Attributes.Append(xdoc.CreateAttribute("type")).Value = "BACnetSchedules"
             _collection.Attributes.Append(xdoc.CreateAttribute("id")).Value = item.Key
